@@ -89,14 +89,17 @@ Module clsGlobals
         Return Convert.ToBase64String(buff)
     End Function
 
-    Public Function ExecSQL(ByVal strSQL As String) As String
-        ' Excutes what ever SQL you send to it
+    Public Function ExecSQL(ByVal strSQL As String, ByVal ParamArray values() As Object) As String
+        ' Excutes what ever SQL you send to it, with values for its "?" placeholders in order
         'Return string is Empty if there were no error
         'Retrun string will contain Error message when thereis an error.
         Dim dbconn As New System.Data.OleDb.OleDbConnection( _
                 "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" + DBLocation + _
                 ";Persist Security Info=False")
         Dim dbcomm As New System.Data.OleDb.OleDbCommand(strSQL, dbconn)
+        For Each value As Object In values
+            dbcomm.Parameters.AddWithValue("?", value)
+        Next
         Try
             dbconn.Open()
             dbcomm.ExecuteNonQuery()
