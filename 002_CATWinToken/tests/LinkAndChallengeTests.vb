@@ -8,7 +8,7 @@ Public Class LinkAndChallengeTests
         Try
             WaitFor(Function() StoredSites().Length > 0, 30)
         Finally
-            program.Kill()
+            If Not program.HasExited Then program.Kill()
         End Try
         Assert.Equal({"Bank/alice/https://bank.example.com"}, StoredSites())
         Dim account As New clsSiteAccount With {.Site = "Bank", .Account = "alice"}
