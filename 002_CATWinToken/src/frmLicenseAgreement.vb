@@ -17,10 +17,15 @@ Public Class frmLicenseAgreement
             Dim inFileName As String
             Dim myProcess As New Process()
 
-            inFileName = Application.StartupPath + "\LicenseAgreement.rtf"
+            inFileName = IO.Path.Combine(Application.StartupPath, "LicenseAgreement.rtf")
             inFileName = Replace(inFileName, "\bin\Debug", "")
 
             myProcess.StartInfo.FileName = inFileName
+            ' Mono on Unix does not hand a shell execute on to the desktop's opener: run xdg-open.
+            If Environment.OSVersion.Platform = PlatformID.Unix Then
+                myProcess.StartInfo.FileName = "xdg-open"
+                myProcess.StartInfo.Arguments = """" + inFileName + """"
+            End If
             myProcess.StartInfo.WindowStyle = ProcessWindowStyle.Normal
             ' Shell execution opens the file with the program registered for .rtf, where the user
             ' prints it.

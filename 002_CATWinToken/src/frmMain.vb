@@ -162,6 +162,11 @@ Public Class frmMain
             If Not IsBrowserUrl(currSiteAccount.URL) Then Exit Sub
             Dim proc As New Process
             proc.StartInfo.FileName = currSiteAccount.URL
+            ' Mono on Unix does not hand a shell execute on to the desktop's opener: run xdg-open.
+            If Environment.OSVersion.Platform = PlatformID.Unix Then
+                proc.StartInfo.FileName = "xdg-open"
+                proc.StartInfo.Arguments = """" + currSiteAccount.URL + """"
+            End If
             proc.StartInfo.UseShellExecute = True
             proc.Start()
 
@@ -263,6 +268,11 @@ Public Class frmMain
             If Not IsBrowserUrl(currSiteAccount.URL) Then Exit Sub
             Dim proc As New Process
             proc.StartInfo.FileName = currSiteAccount.URL
+            ' Mono on Unix does not hand a shell execute on to the desktop's opener: run xdg-open.
+            If Environment.OSVersion.Platform = PlatformID.Unix Then
+                proc.StartInfo.FileName = "xdg-open"
+                proc.StartInfo.Arguments = """" + currSiteAccount.URL + """"
+            End If
             proc.StartInfo.UseShellExecute = True
             proc.Start()
         Catch ex As Exception

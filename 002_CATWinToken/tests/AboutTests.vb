@@ -38,4 +38,22 @@ Public Class AboutTests
         Assert.StartsWith("CAT Windows Soft Token - License Agreement", shown)
         Assert.True(readOnlyText)
     End Sub
+
+    <Fact>
+    Public Sub PrintHandsTheLicenseAgreementBesideTheExeToTheDesktopsOpener()
+        Dim opened As String = RecordOpener()
+        WhenModalOpens(Sub(box)
+                           WhenModalOpens(Sub(license)
+                                              DirectCast(license, frmLicenseAgreement).Print_PB.PerformClick()
+                                              DirectCast(license, frmLicenseAgreement).OK_PB.PerformClick()
+                                          End Sub)
+                           DirectCast(box, frmAboutBox).LicenseAgreement_PB.PerformClick()
+                           DirectCast(box, frmAboutBox).OK_PB.PerformClick()
+                       End Sub)
+        CATWinToken.My.MyProject.Forms.frmAboutBox.ShowDialog()
+        WaitFor(Function() IO.File.Exists(opened) AndAlso IO.File.ReadAllText(opened).EndsWith(vbLf))
+        Dim agreement As String = IO.File.ReadAllText(opened).TrimEnd(vbLf)
+        Assert.Equal(IO.Path.Combine(Application.StartupPath, "LicenseAgreement.rtf"), agreement)
+        Assert.True(IO.File.Exists(agreement))
+    End Sub
 End Class

@@ -40,6 +40,19 @@ Public Class MainWindowTests
     End Sub
 
     <Fact>
+    Public Sub URLHandsOnlyAnHttpURLToTheDesktopsOpener()
+        Dim opened As String = RecordOpener()
+        StoreAccount("Archive", "bob", "ftp://files.example.com", "ABCDEFGH", PasswordTypes.OTP)
+        StoreAccount("Bank", "alice", "https://bank.example.com/login?a=1&b=2#top", "12345678", PasswordTypes.NOTP)
+        Dim main As frmMain = StartMain()
+        main.OpenSiteURL.PerformClick()
+        main.Sites_Lst.Items(1).Selected = True
+        main.OpenSiteURL.PerformClick()
+        WaitFor(Function() IO.File.Exists(opened) AndAlso IO.File.ReadAllText(opened).EndsWith(vbLf))
+        Assert.Equal({"https://bank.example.com/login?a=1&b=2#top"}, IO.File.ReadAllLines(opened))
+    End Sub
+
+    <Fact>
     Public Sub TheWindowClosesAfterAMinuteWithoutActivity()
         Dim main As frmMain = StartMain()
         LastRefresh = Now.AddSeconds(-30)

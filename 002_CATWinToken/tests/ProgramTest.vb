@@ -55,6 +55,19 @@ Public MustInherit Class ProgramTest
         Return main.Sites_Lst.SelectedItems(0).Text + "/" + main.Sites_Lst.SelectedItems(0).SubItems(1).Text
     End Function
 
+    ''' <summary>
+    ''' Puts an xdg-open of its own at the front of PATH that writes its arguments, a line each, to
+    ''' the file whose path it returns.
+    ''' </summary>
+    Protected Shared Function RecordOpener() As String
+        Dim folder As String = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), IO.Path.GetRandomFileName())).FullName
+        Dim opened As String = IO.Path.Combine(folder, "opened")
+        IO.File.WriteAllText(IO.Path.Combine(folder, "xdg-open"), "#!/bin/sh" + vbLf + "printf '%s\n' ""$@"" >> '" + opened + "'" + vbLf)
+        Process.Start("chmod", "+x " + IO.Path.Combine(folder, "xdg-open")).WaitForExit()
+        Environment.SetEnvironmentVariable("PATH", folder + IO.Path.PathSeparator + Environment.GetEnvironmentVariable("PATH"))
+        Return opened
+    End Function
+
     ''' <summary>Lets the message loop run until done() holds, for some seconds at most.</summary>
     Protected Shared Sub WaitFor(ByVal done As Func(Of Boolean), Optional ByVal seconds As Integer = 5)
         Dim deadline As Date = Now.AddSeconds(seconds)
