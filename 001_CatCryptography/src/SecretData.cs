@@ -124,7 +124,7 @@ namespace Cat.Cryptography
         /// <returns>Otp</returns>
         public virtual Otp CreateOtp(int length, int pwtype)
         {
-            return (CreateOtp (DateTime.Now, length, pwtype));
+            return (CreateOtp (DateTime.UtcNow, length, pwtype));
         }
 
         #endregion

@@ -58,6 +58,20 @@ public class OtpTests
         Assert.NotEqual(Rfc4226Secret.CreateOtp(12346, 3, 0), Rfc4226Secret.CreateOtp(time, 3, 0));
         // HMAC types take the counter big-endian in an eight-byte field.
         Assert.Equal(Rfc4226Secret.CreateOtp(new byte[] { 0, 0, 0x30, 0x39, 0, 0, 0, 0 }, 3, 2), Rfc4226Secret.CreateOtp(12345, 3, 2));
+        // The current password counts UTC minutes, also on a machine whose clock is nine hours ahead.
+        string zone = Environment.GetEnvironmentVariable("TZ");
+        Environment.SetEnvironmentVariable("TZ", "Asia/Tokyo");
+        TimeZoneInfo.ClearCachedData();
+        try
+        {
+            DateTime utc = DateTime.UtcNow;
+            Assert.Contains(Rfc4226Secret.CreateOtp(3, 2), new[] { Rfc4226Secret.CreateOtp(utc, 3, 2), Rfc4226Secret.CreateOtp(utc.AddMinutes(1), 3, 2) });
+        }
+        finally
+        {
+            Environment.SetEnvironmentVariable("TZ", zone);
+            TimeZoneInfo.ClearCachedData();
+        }
     }
 
     [Fact]

@@ -22,7 +22,7 @@ Public Class clsCrypto
             DES.Mode = CipherMode.ECB
 
             Dim DESEncrypter As ICryptoTransform = DES.CreateEncryptor
-            Dim Buffer As Byte() = ASCIIEncoding.ASCII.GetBytes(sIn)
+            Dim Buffer As Byte() = Encoding.UTF8.GetBytes(sIn)
             EncryptTripleDES = Convert.ToBase64String(DESEncrypter.TransformFinalBlock(Buffer, 0, Buffer.Length))
         Catch ex As Exception
             myErrorMSG = ex.Message
@@ -40,7 +40,7 @@ Public Class clsCrypto
             DES.Mode = CipherMode.ECB
             Dim DESDecrypter As ICryptoTransform = DES.CreateDecryptor
             Dim Buffer As Byte() = Convert.FromBase64String(sOut)
-            DecryptTripleDES = ASCIIEncoding.ASCII.GetString(DESDecrypter.TransformFinalBlock(Buffer, 0, Buffer.Length), 0, PWLen)
+            DecryptTripleDES = Encoding.UTF8.GetString(DESDecrypter.TransformFinalBlock(Buffer, 0, Buffer.Length)).Substring(0, PWLen)
         Catch ex As Exception
             myErrorMSG = ex.Message
             DecryptTripleDES = ""

@@ -15,7 +15,7 @@ Module clsGlobals
     ByVal sOutputFilename As String, _
     ByVal sKey As String) As Integer
 
-        Dim fsInput As System.IO.FileStream
+        Dim fsInput As System.IO.FileStream = Nothing
         Dim DES As New System.Security.Cryptography.DESCryptoServiceProvider
         Dim desencrypt As ICryptoTransform
         Dim cryptostream As CryptoStream
@@ -30,13 +30,15 @@ Module clsGlobals
             'Create variables to help with read and write. 
             desencrypt = DES.CreateDecryptor() 'Creates the decryptor object. 
             cryptostream = New CryptoStream(fsInput, desencrypt, CryptoStreamMode.Read) 'Creates the cryptostream object. 
+            Dim sDecrypted As String = New StreamReader(cryptostream).ReadToEnd() 'decrypts before the output file is made, so a wrong key leaves none.
             sioutfile = New StreamWriter(sOutputFilename) 'creates the output file for decrypted data.
-            sioutfile.Write(New StreamReader(cryptostream).ReadToEnd()) 'copies decrypted datamto output file.
+            sioutfile.Write(sDecrypted) 'copies decrypted datamto output file.
             sioutfile.Flush()
             sioutfile.Close()
             fsInput.Close()
         Catch ex As Exception
             Result = 1
+            If fsInput IsNot Nothing Then fsInput.Close() 'a wrong key fails while reading: release the input file.
         End Try
         Return Result
     End Function
@@ -105,6 +107,7 @@ Module clsGlobals
             dbcomm.ExecuteNonQuery()
             dbconn.Close()
         Catch ex As Exception
+            dbconn.Close()
             Return ex.Message
         End Try
         Return ""

@@ -34,16 +34,16 @@ Public Class frmAddSite
     End Sub
 
     Private Sub Save_PB_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Save_PB.Click
-        ' Lengths are checked on the untrimmed text, but the trimmed text is what gets stored.
-        If WebSite_Txt.Text.Length = 0 Then
+        ' Lengths are checked on the trimmed text, which is what gets stored.
+        If WebSite_Txt.Text.Trim.Length = 0 Then
             MsgBox("Please enter a Web Site title.")
-        ElseIf WebSite_Txt.Text.Length > 50 Then
+        ElseIf WebSite_Txt.Text.Trim.Length > 50 Then
             MsgBox("Web Site title is limited to 50 characters.")
-        ElseIf UserID_Txt.Text.Length = 0 Then
+        ElseIf UserID_Txt.Text.Trim.Length = 0 Then
             MsgBox("Please enter a User ID.")
-        ElseIf UserID_Txt.Text.Length > 50 Then
+        ElseIf UserID_Txt.Text.Trim.Length > 50 Then
             MsgBox("User ID is limited to 50 characters.")
-        ElseIf (Not SD_Txt.Text.Length = SDlen) Then
+        ElseIf (Not SD_Txt.Text.Trim.Length = SDlen) Then
             MsgBox("Please enter a valid Secret Data. (8 Chars)")
         Else
             LastRefresh = Now()
@@ -73,6 +73,11 @@ Public Class frmAddSite
             siteMan.SiteAccount = SiteAcct
             If Not siteMan.AddSiteAccount() Then
                 MsgBox("Site Account could not be added. Reason: " & siteMan.ErrorMsg)
+                ' An edit puts the old record back, so a save that fails loses no account.
+                If Not (ThisIsAdd) Then
+                    siteMan.SiteAccount = currSiteAccount
+                    siteMan.AddSiteAccount()
+                End If
             Else
                 My.Settings.LastSelectedSite = SiteAcct.Site
                 My.Settings.LastSelectedUserId = SiteAcct.Account

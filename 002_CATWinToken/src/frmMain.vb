@@ -87,7 +87,7 @@ Public Class frmMain
             NewAccount.OTPLength = 6
             NewAccount.PasswordType = Val(QS("pwtype"))
             AddIt = True
-            If QS("encrypted").ToLower = "true" Then
+            If LCase(QS("encrypted")) = "true" Then
                 Dim PW As String = InputBox("The Account to be added is encrypted. Please enter the Password:", "Add New Account", currPW)
                 If PW.Length > 0 Then
                     Dim DecSD As String = CClasses.CHexIt.getTheOrgStr(NewAccount.SD, PW)
@@ -97,6 +97,8 @@ Public Class frmMain
                         MsgBox("Could not decrypt the SD. Account will not be added.")
                         AddIt = False
                     End If
+                Else
+                    AddIt = False
                 End If
             End If
             If AddIt Then
@@ -107,8 +109,8 @@ Public Class frmMain
                 SM.SiteAccount = NewAccount
                 If SM.AddSiteAccount() = False Then
                     MsgBox("Site Account could not be added. Reason: " + SM.ErrorMsg)
-                    ' Returning here skips RefreshSitesList, so the list stays empty after a
-                    ' failed add.
+                    ' The list is filled again; returning skips saving this account as the last selected.
+                    RefreshSitesList()
                     Exit Sub
                 End If
                 My.Settings.LastSelectedSite = NewAccount.Site

@@ -32,7 +32,7 @@ Public Class LinkAndChallengeTests
     End Sub
 
     <Fact>
-    Public Sub AWrongPasswordAddsNothing()
+    Public Sub AWrongPasswordOrNoneAddsNothing()
         FirstAccount = CatServer.Link("secret", "Bank", "alice", "https://bank.example.com", "ABCDEFGH", "0")
         WhenModalOpens(Sub(box)
                            box.Controls.OfType(Of TextBox)().Single().Text = "password"
@@ -41,6 +41,12 @@ Public Class LinkAndChallengeTests
                        End Sub)
         Dim main As frmMain = StartMain()
         Assert.Equal({"Add New Account", "Could not decrypt the SD. Account will not be added."}, Said)
+        Assert.Empty(StoredSites())
+        main.Close()
+
+        WhenModalOpens(Sub(box) box.DialogResult = DialogResult.Cancel)
+        StartMain()
+        Assert.Equal(3, Said.Count)
         Assert.Empty(StoredSites())
     End Sub
 

@@ -78,6 +78,31 @@ Public Class SiteAccountTests
     End Sub
 
     <Fact>
+    Public Sub AnUpdateThatCannotBeStoredKeepsTheOldRecord()
+        StoreAccount("Bank", "alice", "https://bank.example.com", "ABCDEFGH", PasswordTypes.Fixed)
+        ' Refuses a URL that is too long for its column, as Jet does.
+        Assert.Equal("", ExecSQL("CREATE TRIGGER UrlSize BEFORE INSERT ON Accounts WHEN length(NEW.URL) > 255 BEGIN SELECT RAISE(ABORT, 'The field is too small'); END"))
+        Try
+            Dim main As frmMain = StartMain()
+            WhenModalOpens(Sub(dialog)
+                               Dim update As frmAddSite = DirectCast(dialog, frmAddSite)
+                               update.URL_Txt.Text = "https://bank.example.com/" + New String("a"c, 300)
+                               WhenModalOpens(AddressOf PressOK)
+                               update.Save_PB.PerformClick()
+                               update.Exit_PB.PerformClick()
+                           End Sub)
+            main.UpdateSite.PerformClick()
+        Finally
+            ExecSQL("DROP TRIGGER UrlSize")
+        End Try
+        Assert.StartsWith("Site Account could not be added. Reason: ", Said(1))
+        Assert.Equal({"Bank/alice/https://bank.example.com"}, StoredSites())
+        Dim account As New clsSiteAccount With {.Site = "Bank", .Account = "alice"}
+        Call New frmMain().GetAccount(account)
+        Assert.Equal("ABCDEFGH", account.SD)
+    End Sub
+
+    <Fact>
     Public Sub RemoveDeletesTheSelectedAccountOnceConfirmed()
         StoreAccount("Bank", "alice", "", "ABCDEFGH", PasswordTypes.Fixed)
         StoreAccount("Mail", "bob", "", "12345678", PasswordTypes.Fixed)
@@ -122,9 +147,9 @@ Public Class SiteAccountTests
                     End Function
         Assert.Equal("ABCDEFGH", shown(0))
         Assert.Matches("^[0-9]{6}$", shown(1))
-        Assert.Contains(shown(1), {secret.CreateOtp(3, 2).GetSpecialNumericValue(6), secret.CreateOtp(Now.AddMinutes(-1), 3, 2).GetSpecialNumericValue(6)})
+        Assert.Contains(shown(1), {secret.CreateOtp(3, 2).GetSpecialNumericValue(6), secret.CreateOtp(Date.UtcNow.AddMinutes(-1), 3, 2).GetSpecialNumericValue(6)})
         Assert.Matches("^[0-9a-f]{6}$", shown(2))
-        Assert.Contains(shown(2), {secret.CreateOtp(3, 0).HexString.ToLower, secret.CreateOtp(Now.AddMinutes(-1), 3, 0).HexString.ToLower})
+        Assert.Contains(shown(2), {secret.CreateOtp(3, 0).HexString.ToLower, secret.CreateOtp(Date.UtcNow.AddMinutes(-1), 3, 0).HexString.ToLower})
     End Sub
 
     <Fact>
@@ -138,5 +163,10 @@ Public Class SiteAccountTests
         currPW = ""
         main.GetAccount(account)
         Assert.Equal("ABCDEFGH", account.SD)
+
+        StoreAccount("Café", "zoë", "", "ÉBCDEFGH", PasswordTypes.Fixed)
+        account = New clsSiteAccount With {.Site = "Café", .Account = "zoë"}
+        main.GetAccount(account)
+        Assert.Equal("ÉBCDEFGH", account.SD)
     End Sub
 End Class
