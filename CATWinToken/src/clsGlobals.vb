@@ -116,12 +116,12 @@ Module clsGlobals
 
     Public Function Data_Hex_Asc(ByVal Data As String) As String
         ' Takes Data as Variable of length 8 and turns it into HEX
-        Dim strdddHex As String = ""
+        Dim strHex As String = ""
         Data_Hex_Asc = ""
         While Data.Length > 0
-            strdddHex = Hex(Asc(Data.Substring(0, 1).ToString))
+            strHex = Hex(Asc(Data.Substring(0, 1)))
             Data = Data.Substring(1, Data.Length - 1)
-            Data_Hex_Asc = Data_Hex_Asc + strdddHex
+            Data_Hex_Asc = Data_Hex_Asc + strHex
         End While
     End Function
 

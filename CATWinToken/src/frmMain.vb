@@ -25,11 +25,11 @@ Public Class frmMain
 
                 Select Case (currSiteAccount.PasswordType)
                     Case 1 'Text
-                        FormattedOTP = CType(OTP, Cat.Cryptography.ByteClass).GetString
+                        FormattedOTP = OTP.GetString
                     Case 2 'Numeric
                         FormattedOTP = OTP.GetSpecialNumericValue(currSiteAccount.OTPLength)
                     Case Else 'HexaDecimal
-                        FormattedOTP = CType(OTP, Cat.Cryptography.ByteClass).HexString.ToLower
+                        FormattedOTP = OTP.HexString.ToLower
                 End Select
 
                 OTP_Txt.Text = FormattedOTP

@@ -75,7 +75,7 @@ namespace Cat.Cryptography
             StringBuilder buf = new StringBuilder();
             for (int i = 0; i < Length; i ++)
             {
-                buf.Append(string.Format("{0:X2}", (int)this[i]));
+                buf.Append(string.Format("{0:X2}", this[i]));
             }
             return buf.ToString();
         }

@@ -42,7 +42,7 @@ namespace Cat.Cryptography
             {
                 sotp = "0" + sotp;
             }
-            return sotp.ToString ();
+            return sotp;
         }
 
         // Array that maps the number of digits to the correct modulus
