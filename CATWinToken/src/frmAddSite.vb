@@ -15,11 +15,11 @@ Public Class frmAddSite
             SD_Txt.Text = currSiteAccount.SD
             ' Any other stored type leaves OTP checked, as set by ClearInput.
             Select Case currSiteAccount.PasswordType
-                Case 0
+                Case PasswordTypes.OTP
                     rbOTP.Checked = True
-                Case 1
+                Case PasswordTypes.Fixed
                     rbFixed.Checked = True
-                Case 2
+                Case PasswordTypes.NOTP
                     rbNOTP.Checked = True
             End Select
         End If

@@ -24,9 +24,9 @@ Public Class frmMain
                 OTP = SecData.CreateOtp(currSiteAccount.OTPLength / 2, currSiteAccount.PasswordType)
 
                 Select Case (currSiteAccount.PasswordType)
-                    Case 1 'Text
+                    Case PasswordTypes.Fixed 'Text
                         FormattedOTP = OTP.GetString
-                    Case 2 'Numeric
+                    Case PasswordTypes.NOTP 'Numeric
                         FormattedOTP = OTP.GetSpecialNumericValue(currSiteAccount.OTPLength)
                     Case Else 'HexaDecimal
                         FormattedOTP = OTP.HexString.ToLower
