@@ -228,10 +228,10 @@ Public Class frmMain
             Exit Sub
         End If
         If MsgBox("You are about to remove the selected Site/Account. Please press OK to continue", MsgBoxStyle.OkCancel, "Remove Site") = MsgBoxResult.Ok Then
-            Dim SA As New clsSiteManager
-            SA.SiteAccount = currSiteAccount
-            If SA.RemoveSiteAccount() = False Then
-                MsgBox("Could not remove site. Reason: " + SA.ErrorMsg)
+            Dim SM As New clsSiteManager
+            SM.SiteAccount = currSiteAccount
+            If SM.RemoveSiteAccount() = False Then
+                MsgBox("Could not remove site. Reason: " + SM.ErrorMsg)
             End If
 
             RefreshSitesList()
